@@ -339,8 +339,6 @@ Public Class frmMain
     Public Sub SendCMD(ByVal tarCMD As String, ByVal tarFName As String, ByVal Append As Boolean)
 
         Dim cmdRun As String
-        Dim dub As Double
-        dub = -1
 
         If Append = False Then
             cmdRun = """" + tarCMD + " > " + """" + tarFName + """" + """"
@@ -354,7 +352,7 @@ Public Class frmMain
         ' cmd.exe /a /c "ipconfig /all  >> "C:\Temp\x.log"", so cmd executes ipconfig /all  >>
         ' "C:\Temp\x.log". /a makes the redirected output ANSI. Wait True with timeout -1 blocks
         ' until the command exits, which keeps the log sections in call order.
-        Shell("cmd.exe /a /c " + cmdRun, AppWinStyle.Hide, True, dub)
+        Shell("cmd.exe /a /c " + cmdRun, AppWinStyle.Hide, True, -1)
 
     End Sub
 
