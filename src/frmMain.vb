@@ -11,7 +11,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblVer.Click
+    Private Sub lblVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblVer.Click
 
     End Sub
 
