@@ -50,7 +50,7 @@ Public Class frmMain
 
 
         Dim tarFName As String = ""
-        Dim jStr As String = ""
+        Dim fileDate As String = ""
         Dim stopLoop As Integer
 
         ' Builds a file-name-safe form of today's date. Each "/" or "\" in the culture's short
@@ -62,14 +62,14 @@ Public Class frmMain
             ' Today is converted to text on every Mid call using the current culture, so the loop
             ' bound and the characters come from the same format.
             If Mid(Today, n, 1) = "/" Or Mid(Today, n, 1) = "\" Then
-                jStr = jStr + "-"
+                fileDate = fileDate + "-"
             Else
-                jStr = jStr + Mid(Today, n, 1)
+                fileDate = fileDate + Mid(Today, n, 1)
             End If
         Next
 
         ' One log per day in the chosen folder, named SystemSpecs-<date>.log.
-        tarFName = txtFolder.Text + "\" + "SystemSpecs-" + jStr + ".log"
+        tarFName = txtFolder.Text + "\" + "SystemSpecs-" + fileDate + ".log"
 
         lblStatus.Text = "Status: Processing..."
         lblStatus.Refresh()
