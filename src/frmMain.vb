@@ -368,11 +368,11 @@ Public Class frmMain
 
     End Sub
 
-    Public Sub SendExplorer(ByVal tarFName As String)
+    Public Sub SendExplorer(ByVal tarFolder As String)
 
         Dim cmdRun As String
 
-        cmdRun = """" + "Explorer " + """" + tarFName + """" + """"
+        cmdRun = """" + "Explorer " + """" + tarFolder + """" + """"
 
         ' As in SendNotepad, this does not wait, so the click handler can finish while Explorer
         ' opens.
